@@ -34,5 +34,14 @@ Namespace Forms
                 FormBorderStyle = If(value, FormBorderStyle.Sizable, FormBorderStyle.FixedSingle)
             End Set
         End Property
+
+        ' The size is fixed once the form is laid out and scaled, just before it is first shown.
+        Protected Overrides Sub OnLoad(e As EventArgs)
+            If Not _resizable Then
+                MinimumSize = Size
+                MaximumSize = Size
+            End If
+            MyBase.OnLoad(e)
+        End Sub
     End Class
 End Namespace
