@@ -47,11 +47,11 @@ Public Class Form1
                 Try
                     Rename(strPath + "\RALNOLINOrderELF_new.exe", strPath + "\RALNOLINOrderELF.exe")
                 Catch ex As Exception
-
+                    ' Without the new file in place the update has failed, so it goes to the outer Catch.
+                    Throw
                 End Try
 
-                ' This only records that the new file was found. Step failures above are
-                ' swallowed.
+                ' The new file is in place. Failures of the steps before Rename are swallowed.
                 bFlag = True
             Else
                 bFlag = False

@@ -30,10 +30,12 @@ Module MyProcess
 
                 If pro.HasExited = False Then '如果程序尚未退出，就結束程序 
                     pro.Kill()
-                    pro.Close()
+                    ' Kill only starts the ending; the file stays locked until the process has exited.
+                    pro.WaitForExit()
                 Else
                     Debug.Print("已結束該程式")
                 End If
+                pro.Close()
             Catch ex As Exception
                 Debug.Print("無法結束該程式或該程式已不存在!")
             Finally
@@ -67,6 +69,7 @@ Module MyProcess
                 arrFindProID(i) = procTemp.Id
                 i += 1
             End If
+            procTemp.Close()
         Next
 
     End Sub

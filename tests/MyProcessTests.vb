@@ -15,8 +15,9 @@ Public Class MyProcessTests
 
             MyProcess.KillProcessByName("ralnolinorderelf")
 
-            Assert.True(first.WaitForExit(5000))
-            Assert.True(second.WaitForExit(5000))
+            ' The processes have ended by the time it returns, so that their files are free.
+            Assert.True(first.HasExited)
+            Assert.True(second.HasExited)
             Assert.False(bystander.HasExited)
         Finally
             bystander.Kill()

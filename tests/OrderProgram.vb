@@ -19,8 +19,8 @@ Module OrderProgram
         Return folder
     End Function
 
-    Public Function Start(exe As String) As Process
-        Return Process.Start(New ProcessStartInfo(exe) With {.UseShellExecute = False})
+    Public Function Start(exe As String, Optional arguments As String = "") As Process
+        Return Process.Start(New ProcessStartInfo(exe, arguments) With {.UseShellExecute = False})
     End Function
 
     Public Sub EndAll(folder As String)

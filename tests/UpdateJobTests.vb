@@ -30,6 +30,26 @@ Public Class UpdateJobTests
         End Try
     End Sub
 
+    ' chattr +i keeps even root from deleting the old file, as a locked file is kept on Windows.
+    <Fact>
+    Public Sub OldFileThatCannotBeReplacedIsNotReportedAsUpdated()
+        Dim folder = NewFolder()
+        Dim exe = Path.Combine(folder, "RALNOLINOrderELF.exe")
+        Dim newExe = Path.Combine(folder, "RALNOLINOrderELF_new.exe")
+        File.Copy(StandIn, exe)
+        File.Copy(StandIn, newExe)
+        Start("chattr", "+i """ & exe & """").WaitForExit()
+        Try
+            Assert.Equal(0, RunValviDor(folder))
+
+            Assert.True(File.Exists(newExe))
+            Assert.Empty(Process.GetProcessesByName("RALNOLINOrderELF"))
+        Finally
+            Start("chattr", "-i """ & exe & """").WaitForExit()
+            EndAll(folder)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub WithoutNewFileNothingChangesAndNothingStarts()
         Dim folder = NewFolder()
