@@ -11,7 +11,7 @@ Public Class Form1
         ' Disabling the timer first makes this tick run only once, 3000 ms after the form loads.
         Timer1.Enabled = False
         Dim strPath = Application.StartupPath
-        Dim bFlag As Boolean = False
+        Dim bUpdated As Boolean = False
         Try
             'Kill the ProcessName=RALNOLINOrderELF running on the NT System
             MyProcess.KillProcessByName("RALNOLINOrderELF")
@@ -52,17 +52,17 @@ Public Class Form1
                 End Try
 
                 ' The new file is in place. Failures of the steps before Rename are swallowed.
-                bFlag = True
+                bUpdated = True
             Else
-                bFlag = False
+                bUpdated = False
             End If
         Catch ex As Exception
             Debug.Print("非預期錯誤!")
-            bFlag = False
+            bUpdated = False
         End Try
 
 
-        If bFlag Then
+        If bUpdated Then
             ' MsgBox blocks, so the tool restarts only after the user dismisses it.
             MsgBox("程式更新完畢，稍後將自動執行下單機主程式。" + vbCrLf + vbCrLf + _
                    "若要繼續執行策略監控，請主程式運行後，按下啟動下單機。", vbOKOnly, "更新訊息")
